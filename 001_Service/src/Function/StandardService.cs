@@ -1,0 +1,18 @@
+using DAO;
+using System.Collections;
+using System.Collections.Generic;
+
+namespace Service.Function
+{
+    public class StandardService
+    {
+        public IDictionary searchStandards(string standardStr) {
+            Dictionary<string, string> dictionary = new Dictionary<string, string>();
+            // "stds_str" is the form field name the v2/std_match endpoint reads.
+            dictionary.Add("stds_str", standardStr);
+            // The cast to Dictionary<string, object> throws InvalidCastException if
+            // SendPostRequest returns another type; a null result passes through.
+            return (Dictionary<string, object>)HttpRequest.SendPostRequest("v2/std_match", dictionary);
+        }
+    }
+}
