@@ -3,7 +3,7 @@ using System.Collections.Generic;
 using System.Collections;
 
 using Service.Variables;
-using Service.Common.Utils;
+using Service.Common;
 
 namespace Service.Function
 {
