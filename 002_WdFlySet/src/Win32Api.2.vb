@@ -472,7 +472,9 @@ Partial Public Class Win32Api
     End Function
     ''' <summary>
     ''' The value starts right after the first occurrence of 参数名称. With 优先检测逗号 it ends at the next
-    ''' comma; otherwise it ends at the next space, then at a comma. Example: "字号=12, 加粗" with "字号="
+    ''' comma, else at the first later space that no letter or digit follows ("Times New Roman" stays
+    ''' whole); otherwise it ends at the next space, then at a comma; at the latest it ends with the
+    ''' string. Example: "字号=12, 加粗" with "字号="
     ''' gives iStart 4, comma at 6, Mid(s, 4, 2) = "12".
     ''' </summary>
     Public Shared Function 参数名称获取参数值(ByVal 格式字符串 As String, ByVal 参数名称 As String, ByVal 优先检测逗号 As Boolean) As String
@@ -485,16 +487,18 @@ Partial Public Class Win32Api
                 iLenth = InStr(iStart, 格式字符串, ",")
                 If iLenth = 0 Then
                     iLenth = InStr(iStart + 1, 格式字符串, " ")
-                    While iLenth < 格式字符串.Length
+                    While iLenth > 0 And iLenth < 格式字符串.Length
                         Dim 对比字符 As Char = 格式字符串.Chars(iLenth)
                         If (InStr("abcdefghijklmnopqrstuvwxyzABCDEFGHIJKLMNOPQRSTUVWXYZ0123456789", 格式字符串.Chars(iLenth)) > 0) Then
                             iLenth += 1
+                        Else
+                            Exit While
                         End If
                         iLenth = InStr(iLenth, 格式字符串, " ")
                     End While
                 End If
                 If iLenth = 0 Then
-                    iLenth = 格式字符串.Length
+                    iLenth = 格式字符串.Length + 1
                 End If
             Else
                 iLenth = InStr(iStart + 1, 格式字符串, " ")
@@ -502,7 +506,7 @@ Partial Public Class Win32Api
                     iLenth = InStr(iStart + 1, 格式字符串, ",")
                 End If
                 If iLenth = 0 Then
-                    iLenth = 格式字符串.Length
+                    iLenth = 格式字符串.Length + 1
                 End If
             End If
 
@@ -511,7 +515,8 @@ Partial Public Class Win32Api
         Return Str_参数
     End Function
     ''' <summary>
-    ''' Reads the integer after 参数名称, up to a comma or else a space, as a packed ARGB value.
+    ''' Reads the integer after 参数名称, up to a comma, else a space, else the string's end, as a
+    ''' packed ARGB value.
     ''' Example: "-65536" gives FromArgb(-65536), opaque red. The result is Transparent when the
     ''' name is missing or the text is not numeric.
     ''' </summary>
@@ -523,6 +528,9 @@ Partial Public Class Win32Api
             iLenth = InStr(iStart, 格式字符串, ",")
             If iLenth = 0 Then
                 iLenth = InStr(iStart + 1, 格式字符串, " ")
+            End If
+            If iLenth = 0 Then
+                iLenth = 格式字符串.Length + 1
             End If
             If IsNumeric(Mid(格式字符串, iStart, iLenth - iStart).Trim) Then
                 Dim 颜色字符串 As Integer = CInt(Mid(格式字符串, iStart, iLenth - iStart).Trim)

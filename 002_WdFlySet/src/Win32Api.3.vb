@@ -91,7 +91,7 @@ Partial Public Class Win32Api
             Catch
                 ' Any failure in the Try lands here and counts the whole document with nothing in
                 ' front, the same as the unrestricted branch.
-                WFS.C_选择区域.Rng_选择范围 = WFS.W0.Range
+                WFS1.C_选择区域.Rng_选择范围 = WFS1.W0.Range
                 Pw.C_选择区域.Count_Tables_前部 = 0
                 Pw.C_选择区域.Count_Tables_范围 = WFS1.W0.Range.Tables.Count
                 Pw.C_选择区域.Obj_Tables = WFS1.W0.Range.Tables
@@ -123,7 +123,7 @@ Partial Public Class Win32Api
                     Pw.C_选择区域.Count_OMaths_范围 = Pw.C_选择区域.Obj_OMaths.Count
                 End If
             Catch
-                WFS.C_选择区域.Rng_选择范围 = WFS.W0.Range
+                WFS1.C_选择区域.Rng_选择范围 = WFS1.W0.Range
                 Pw.C_选择区域.Count_OMaths_前部 = 0
                 Pw.C_选择区域.Count_OMaths_范围 = WFS1.W0.Range.OMaths.Count
                 Pw.C_选择区域.Obj_OMaths = WFS1.W0.Range.OMaths
@@ -153,7 +153,7 @@ Partial Public Class Win32Api
                     Pw.C_选择区域.Count_InlineShapes_范围 = Pw.C_选择区域.Obj_InlineShapes.Count
                 End If
             Catch
-                WFS.C_选择区域.Rng_选择范围 = WFS.W0.Range
+                WFS1.C_选择区域.Rng_选择范围 = WFS1.W0.Range
                 Pw.C_选择区域.Count_InlineShapes_前部 = 0
                 Pw.C_选择区域.Count_InlineShapes_范围 = WFS1.W0.Range.InlineShapes.Count
                 Pw.C_选择区域.Obj_InlineShapes = WFS1.W0.Range.InlineShapes
@@ -184,7 +184,7 @@ Partial Public Class Win32Api
                     Pw.C_选择区域.Count_Shapes_范围 = Pw.C_选择区域.Obj_Shapes.Count
                 End If
             Catch
-                WFS.C_选择区域.Rng_选择范围 = WFS.W0.Range
+                WFS1.C_选择区域.Rng_选择范围 = WFS1.W0.Range
                 Pw.C_选择区域.Count_Shapes_前部 = 0
                 Pw.C_选择区域.Count_Shapes_范围 = WFS1.W0.Range.ShapeRange.Count
                 Pw.C_选择区域.Obj_Shapes = WFS1.W0.Range.ShapeRange
@@ -214,7 +214,7 @@ Partial Public Class Win32Api
                     Pw.C_选择区域.Count_Sections_范围 = Pw.C_选择区域.Obj_Sections.Count
                 End If
             Catch
-                WFS.C_选择区域.Rng_选择范围 = WFS.W0.Range
+                WFS1.C_选择区域.Rng_选择范围 = WFS1.W0.Range
                 Pw.C_选择区域.Count_Sections_前部 = 0
                 Pw.C_选择区域.Count_Sections_范围 = WFS1.W0.Range.Sections.Count
                 Pw.C_选择区域.Obj_Sections = WFS1.W0.Range.Sections
@@ -243,7 +243,7 @@ Partial Public Class Win32Api
                     Pw.C_选择区域.Count_Fields_范围 = Pw.C_选择区域.Obj_Fields.Count
                 End If
             Catch
-                WFS.C_选择区域.Rng_选择范围 = WFS.W0.Range
+                WFS1.C_选择区域.Rng_选择范围 = WFS1.W0.Range
                 Pw.C_选择区域.Count_Fields_前部 = 0
                 Pw.C_选择区域.Count_Fields_范围 = WFS1.W0.Range.Fields.Count
                 Pw.C_选择区域.Obj_Fields = WFS1.W0.Range.Fields
@@ -272,7 +272,7 @@ Partial Public Class Win32Api
                     Pw.C_选择区域.Count_Hyperlinks_范围 = Pw.C_选择区域.Obj_Hyperlinks.Count
                 End If
             Catch
-                WFS.C_选择区域.Rng_选择范围 = WFS.W0.Range
+                WFS1.C_选择区域.Rng_选择范围 = WFS1.W0.Range
                 Pw.C_选择区域.Count_Hyperlinks_前部 = 0
                 Pw.C_选择区域.Count_Hyperlinks_范围 = WFS1.W0.Range.Hyperlinks.Count
                 Pw.C_选择区域.Obj_Hyperlinks = WFS1.W0.Range.Hyperlinks

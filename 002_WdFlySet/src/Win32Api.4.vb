@@ -24,7 +24,7 @@ Partial Public Class Win32Api
                         .C_选择区域.Count_Frames_范围 = .C_选择区域.Obj_Frames.Count
                     End If
                 Catch
-                    WFS.C_选择区域.Rng_选择范围 = WFS.W0.Range
+                    WFS1.C_选择区域.Rng_选择范围 = WFS1.W0.Range
                     .C_选择区域.Count_Frames_前部 = 0
                     .C_选择区域.Count_Frames_范围 = WFS1.W0.Range.Frames.Count
                     .C_选择区域.Obj_Frames = WFS1.W0.Range.Frames
@@ -53,7 +53,7 @@ Partial Public Class Win32Api
                         .C_选择区域.Count_Footnotes_范围 = .C_选择区域.Obj_Footnotes.Count
                     End If
                 Catch
-                    WFS.C_选择区域.Rng_选择范围 = WFS.W0.Range
+                    WFS1.C_选择区域.Rng_选择范围 = WFS1.W0.Range
                     .C_选择区域.Count_Footnotes_前部 = 0
                     .C_选择区域.Count_Footnotes_范围 = WFS1.W0.Range.Footnotes.Count
                     .C_选择区域.Obj_Footnotes = WFS1.W0.Range.Footnotes
@@ -82,7 +82,7 @@ Partial Public Class Win32Api
                         .C_选择区域.Count_Endnotes_范围 = .C_选择区域.Obj_Endnotes.Count
                     End If
                 Catch
-                    WFS.C_选择区域.Rng_选择范围 = WFS.W0.Range
+                    WFS1.C_选择区域.Rng_选择范围 = WFS1.W0.Range
                     .C_选择区域.Count_Endnotes_前部 = 0
                     .C_选择区域.Count_Endnotes_范围 = WFS1.W0.Range.Endnotes.Count
                     .C_选择区域.Obj_Endnotes = WFS1.W0.Range.Endnotes
@@ -111,7 +111,7 @@ Partial Public Class Win32Api
                         .C_选择区域.Count_ListParagraphs_范围 = .C_选择区域.Obj_ListParagraphs.Count
                     End If
                 Catch
-                    WFS.C_选择区域.Rng_选择范围 = WFS.W0.Range
+                    WFS1.C_选择区域.Rng_选择范围 = WFS1.W0.Range
                     .C_选择区域.Count_ListParagraphs_前部 = 0
                     .C_选择区域.Count_ListParagraphs_范围 = WFS1.W0.Range.ListParagraphs.Count
                     .C_选择区域.Obj_ListParagraphs = WFS1.W0.Range.ListParagraphs
@@ -140,7 +140,7 @@ Partial Public Class Win32Api
                         .C_选择区域.Count_Comments_范围 = .C_选择区域.Obj_Comments.Count
                     End If
                 Catch
-                    WFS.C_选择区域.Rng_选择范围 = WFS.W0.Range
+                    WFS1.C_选择区域.Rng_选择范围 = WFS1.W0.Range
                     .C_选择区域.Count_Comments_前部 = 0
                     .C_选择区域.Count_Comments_范围 = WFS1.W0.Range.Comments.Count
                     .C_选择区域.Obj_Comments = WFS1.W0.Range.Comments
@@ -169,7 +169,7 @@ Partial Public Class Win32Api
                         .C_选择区域.Count_Revisions_范围 = .C_选择区域.Obj_Revisions.Count
                     End If
                 Catch
-                    WFS.C_选择区域.Rng_选择范围 = WFS.W0.Range
+                    WFS1.C_选择区域.Rng_选择范围 = WFS1.W0.Range
                     .C_选择区域.Count_Revisions_前部 = 0
                     .C_选择区域.Count_Revisions_范围 = WFS1.W0.Range.Revisions.Count
                     .C_选择区域.Obj_Revisions = WFS1.W0.Range.Revisions
@@ -256,9 +256,8 @@ Partial Public Class Win32Api
                     If 现段落字符数 <> 原段落字符数 And InStr(WFS1.KeyWords.Str_空格和制表符, .Characters.Item(第一个有效空格 - 1).Text) > 0 Then
                         Do While 现段落字符数 <> 原段落字符数 And .ComputeStatistics(Word.WdStatistic.wdStatisticLines) > 1
                             If InStr(WFS1.KeyWords.Str_空格和制表符, .Characters.Item(第一个有效空格 - 2).Text) > 0 Then
-                                ' Selection now sits at the gap, so later line-number reads refer
-                                ' to that spot rather than the paragraph end.
-                                .Characters.Item(第一个有效空格 - 1).Select()
+                                ' The selection stays on the paragraph mark, so the line-number
+                                ' read below still checks the paragraph end.
                                 .Characters.Item(第一个有效空格 - 1).Text = String.Empty
                                 第一个有效空格 -= 1
                             Else
