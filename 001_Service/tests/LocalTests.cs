@@ -110,9 +110,8 @@ namespace Service.Tests
             GlobalSettings.Templates = new Template { Name = "论文", TBZhKeyword = "表", TBEnKeyword = "Tab", NumZhKeyword = "章", NumEnKeyword = "Ch" };
             Assert.Equal("图表英文关键字：Tab|图表中文关键字：表|编号英文关键字：Ch|编号中文关键字：章", GlobalSettings.getTemplateByName("论文"));
             Assert.Null(GlobalSettings.getTemplateByName("无"));
-            string outline = GlobalSettings.getTemplateOutline();
-            Assert.StartsWith("拥有模板:图表英文关键字：Fig|", outline);
-            Assert.EndsWith("编号中文关键字：", outline);
+            Assert.Equal("拥有模板:图表英文关键字：Fig|图表中文关键字：图|编号英文关键字：No|编号中文关键字：第；" +
+                "图表英文关键字：Tab|图表中文关键字：表|编号英文关键字：Ch|编号中文关键字：章", GlobalSettings.getTemplateOutline());
         }
 
         [Fact]

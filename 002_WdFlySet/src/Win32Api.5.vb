@@ -43,9 +43,9 @@ Partial Public Class Win32Api
                 .ParagraphFormat.WordWrap = 0
                 WR1文字段First = WFS1.W0.Range(.Start + B - 1, .End - 1)    '标题文字为：整段减去末的1个字符
                 .Characters.First.Select()
-                B1 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdHorizontalPositionRelativeToTextBoundary)           '获取标题结右侧文字点位置
+                B1 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdHorizontalPositionRelativeToPage)           '获取标题结右侧文字点位置
                 .Characters.Item(B - C + 1).Select()
-                B2 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdHorizontalPositionRelativeToTextBoundary)           '获取标题结始文字点位置
+                B2 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdHorizontalPositionRelativeToPage)           '获取标题结始文字点位置
                 Dim 循环次数 As Integer = 0
                 Dim Right As Single, myspace定义文字距离 As Single, Spacing As Single
                 Dim bol空格插入成功 As Boolean = False
@@ -68,7 +68,7 @@ Partial Public Class Win32Api
                         .Characters.Item(B - C + 1).InsertAfter(Space(1))      '每次循环左部标题向左靠近一个空格
                         ' Re-reads the selection made on the run's first space before the loop.
                         ' The space goes in after that character, so the selection stays on it.
-                        B2 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdHorizontalPositionRelativeToTextBoundary)       '重新记录标题结束处位置
+                        B2 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdHorizontalPositionRelativeToPage)       '重新记录标题结束处位置
                         bol空格插入成功 = True
                         循环次数 = 循环次数 + 1
                         '出现标题过长时，会重复插入空格，如不去除空格，标题回到行首，标题后空格会越来越多。
@@ -81,7 +81,7 @@ Partial Public Class Win32Api
                         While B2 < ((S定义页面宽度 / 2) + (S定义内容宽度 / 2) + myspace定义文字距离)
                             If InStr(WFS1.KeyWords.Str_空格和制表符, .Characters.Item(B - C + 2).Text) > 0 Then   '如后数第二个字符为空格
                                 .Characters.Item(B - C + 1).Text = String.Empty                               '删除对象空格，使标题靠近结束文字点
-                                B2 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdHorizontalPositionRelativeToTextBoundary)       '重新记录标题结束处位置
+                                B2 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdHorizontalPositionRelativeToPage)       '重新记录标题结束处位置
                             Else
                                 Exit While
                             End If
@@ -101,7 +101,7 @@ Partial Public Class Win32Api
                         '定位到语句段得最后一个字，如行未位置小于各分段的中间线，且分段次数小于20
                         While (B2 > (S定义页面宽度 * 3 / 4) + (S定义内容宽度 / 2) - Right)
                             .Characters.Item(B - C + 1).InsertAfter(Space(1))      '每次循环左部标题向左靠近一个空格
-                            B2 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdHorizontalPositionRelativeToTextBoundary)       '重新记录标题结束处位置
+                            B2 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdHorizontalPositionRelativeToPage)       '重新记录标题结束处位置
                             bol空格插入成功 = True
                             循环次数 = 循环次数 + 1
                             If 循环次数 > 100 Then Exit While
@@ -111,7 +111,7 @@ Partial Public Class Win32Api
                             While B2 < S定义页面宽度 * 3 / 4 + S定义内容宽度 / 2 - Right
                                 If InStr(WFS1.KeyWords.Str_空格和制表符, .Characters.Item(B - C + 2).Text) > 0 Then   '如后数第二个字符为空格
                                     .Characters.Item(B - C + 1).Text = String.Empty                               '删除对象空格，使标题靠近结束文字点
-                                    B2 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdHorizontalPositionRelativeToTextBoundary)       '重新记录标题结束处位置
+                                    B2 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdHorizontalPositionRelativeToPage)       '重新记录标题结束处位置
                                 Else
                                     Exit While
                                 End If
@@ -121,7 +121,7 @@ Partial Public Class Win32Api
                         '定位到语句段得最后一个字，如行未位置小于各分段的中间线，且分段次数小于20
                         While (B2 > (S定义页面宽度 * 1 / 4) + (S定义内容宽度 / 2) + Spacing)
                             .Characters.Item(B - C + 1).InsertAfter(Space(1))      '每次循环左部标题向左靠近一个空格
-                            B2 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdHorizontalPositionRelativeToTextBoundary)       '重新记录标题结束处位置
+                            B2 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdHorizontalPositionRelativeToPage)       '重新记录标题结束处位置
                             bol空格插入成功 = True
                             循环次数 = 循环次数 + 1
                             If 循环次数 > 100 Then Exit While
@@ -131,7 +131,7 @@ Partial Public Class Win32Api
                             While B2 < S定义页面宽度 * 1 / 4 + S定义内容宽度 / 2 + Spacing
                                 If InStr(WFS1.KeyWords.Str_空格和制表符, .Characters.Item(B - C + 2).Text) > 0 Then   '如后数第二个字符为空格
                                     .Characters.Item(B - C + 1).Text = String.Empty                               '删除对象空格，使标题靠近结束文字点
-                                    B2 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdHorizontalPositionRelativeToTextBoundary)       '重新记录标题结束处位置
+                                    B2 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdHorizontalPositionRelativeToPage)       '重新记录标题结束处位置
                                 Else
                                     Exit While
                                 End If
@@ -185,9 +185,9 @@ Partial Public Class Win32Api
 
                 WR1文字段First = WFS1.W0.Range(.Start + B - 1, .End - 1)    '标题文字为：整段减去末的1个字符
                 WR1文字段First.Characters.First.Select()
-                B1 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdHorizontalPositionRelativeToTextBoundary)           '获取标题结右侧文字点位置
+                B1 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdHorizontalPositionRelativeToPage)           '获取标题结右侧文字点位置
                 .Characters.Last.Select()
-                B2 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdHorizontalPositionRelativeToTextBoundary)           '获取标题结始文字点位置
+                B2 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdHorizontalPositionRelativeToPage)           '获取标题结始文字点位置
                 Dim 循环次数 As Integer = 0
                 Dim Right As Single, myspace定义文字距离 As Single, Spacing As Single
                 Dim bol空格插入成功 As Boolean = False
@@ -202,7 +202,7 @@ Partial Public Class Win32Api
                     myspace定义文字距离 = (WFS1.oWORD.Selection.Sections(1).PageSetup.LeftMargin - WFS1.oWORD.Selection.Sections(1).PageSetup.RightMargin) / 2
                     While (B2 < ((S定义页面宽度 / 2) + (S定义内容宽度 / 2) + myspace定义文字距离) And 循环次数 < 100)  '循环次数是限制循环不充许大于100
                         .Characters.Item(B - C + 1).InsertAfter(Space(1))      '每次循环左部标题向左靠近一个空格
-                        B2 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdHorizontalPositionRelativeToTextBoundary)       '重新记录标题结束处位置
+                        B2 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdHorizontalPositionRelativeToPage)       '重新记录标题结束处位置
                         bol空格插入成功 = True
                         循环次数 = 循环次数 + 1
                         '出现标题过长时，会重复插入空格，如不去除空格，标题回到行首，标题后空格会越来越多。
@@ -214,7 +214,7 @@ Partial Public Class Win32Api
                         While B2 > ((S定义页面宽度 / 2) + (S定义内容宽度 / 2) + myspace定义文字距离)
                             If InStr(WFS1.KeyWords.Str_空格和制表符, .Characters.Item(B - C + 2).Text) > 0 Then   '如后数第二个字符为空格
                                 .Characters.Item(B - C + 1).Text = String.Empty                               '删除对象空格，使标题靠近结束文字点
-                                B2 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdHorizontalPositionRelativeToTextBoundary)       '重新记录标题结束处位置
+                                B2 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdHorizontalPositionRelativeToPage)       '重新记录标题结束处位置
                             Else
                                 Exit While
                             End If
@@ -228,7 +228,7 @@ Partial Public Class Win32Api
                         '定位到语句段得最后一个字，如行未位置小于各分段的中间线，且分段次数小于20
                         While (B2 < (S定义页面宽度 * 3 / 4) + (S定义内容宽度 / 2) - Right)
                             .Characters.Item(B - C + 1).InsertAfter(Space(1))      '每次循环左部标题向左靠近一个空格
-                            B2 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdHorizontalPositionRelativeToTextBoundary)       '重新记录标题结束处位置
+                            B2 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdHorizontalPositionRelativeToPage)       '重新记录标题结束处位置
                             bol空格插入成功 = True
                             循环次数 = 循环次数 + 1
                             If 循环次数 > 100 Then Exit While
@@ -238,7 +238,7 @@ Partial Public Class Win32Api
                             While B2 > S定义页面宽度 * 3 / 4 + S定义内容宽度 / 2 - Right
                                 If InStr(WFS1.KeyWords.Str_空格和制表符, .Characters.Item(B - C + 2).Text) > 0 Then   '如后数第二个字符为空格
                                     .Characters.Item(B - C + 1).Text = String.Empty                               '删除对象空格，使标题靠近结束文字点
-                                    B2 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdHorizontalPositionRelativeToTextBoundary)       '重新记录标题结束处位置
+                                    B2 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdHorizontalPositionRelativeToPage)       '重新记录标题结束处位置
                                 Else
                                     Exit While
                                 End If
@@ -248,7 +248,7 @@ Partial Public Class Win32Api
                         '定位到语句段得最后一个字，如行未位置小于各分段的中间线，且分段次数小于20
                         While (B2 < (S定义页面宽度 * 1 / 4) + (S定义内容宽度 / 2) + Spacing)
                             .Characters.Item(B - C + 1).InsertAfter(Space(1))      '每次循环左部标题向左靠近一个空格
-                            B2 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdHorizontalPositionRelativeToTextBoundary)       '重新记录标题结束处位置
+                            B2 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdHorizontalPositionRelativeToPage)       '重新记录标题结束处位置
                             bol空格插入成功 = True
                             循环次数 = 循环次数 + 1
                             If 循环次数 > 100 Then Exit While
@@ -258,7 +258,7 @@ Partial Public Class Win32Api
                             While B2 > S定义页面宽度 * 1 / 4 + S定义内容宽度 / 2 + Spacing
                                 If InStr(WFS1.KeyWords.Str_空格和制表符, .Characters.Item(B - C + 2).Text) > 0 Then   '如后数第二个字符为空格
                                     .Characters.Item(B - C + 1).Text = String.Empty                               '删除对象空格，使标题靠近结束文字点
-                                    B2 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdHorizontalPositionRelativeToTextBoundary)       '重新记录标题结束处位置
+                                    B2 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdHorizontalPositionRelativeToPage)       '重新记录标题结束处位置
                                 Else
                                     Exit While
                                 End If
@@ -374,7 +374,7 @@ Partial Public Class Win32Api
                     strParText = .Paragraphs(intPar).Range.Text
                     lngParStart = .Paragraphs(intPar).Range.Start
                     intPar = intPar + 1
-                Loop Until Len(strParText) > 2 Or intPar >= .Paragraphs.Count
+                Loop Until Len(strParText) > 2 Or intPar > .Paragraphs.Count
                 ' Each paragraph text keeps its own paragraph mark, so the joined texts stay
                 ' separated. Form-feed characters are removed.
                 strText &= Replace(strParText, vbFormFeed, "")

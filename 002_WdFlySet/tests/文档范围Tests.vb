@@ -46,11 +46,12 @@ Public Class 文档范围Tests
 
     <Fact>
     Public Sub 各节第一个有内容段落()
-        Dim WFS As ClsSet = 新设置(vbCr & "甲节首段" & vbCr & "正文" & vbFormFeed & "乙节首段" & vbCr & "正文" & vbFormFeed & vbFormFeed & "丁节" & vbCr)
-        ' The third section holds only its break, which is dropped from the text.
+        Dim WFS As ClsSet = 新设置(vbCr & "甲节首段" & vbCr & "正文" & vbFormFeed & "乙节首段" & vbCr & "正文" & vbFormFeed & vbFormFeed & vbCr & "丁节" & vbCr)
+        ' The third section holds only its break, which is dropped from the text; the fourth has
+        ' its text in its last paragraph only.
         Dim 结果 As String() = Win32Api.GetSectionFirstParPosAndTextString(WFS.W0)
         Assert.Equal("甲节首段" & vbCr & "乙节首段" & vbCr & "丁节" & vbCr, 结果(0))
-        Assert.Equal(vbCr & "1" & vbCr & "9" & vbCr & "17" & vbCr & "18", 结果(1))
+        Assert.Equal(vbCr & "1" & vbCr & "9" & vbCr & "17" & vbCr & "19", 结果(1))
     End Sub
 
     <Fact>

@@ -40,43 +40,50 @@ Public Class 段落整形Tests
         Next
     End Sub
 
-    ' The front part (31.5 pt) ends where the code aims: page width / 2 + its width / 2 = 313.4 pt.
+    ' The page position of the character at a document position.
+    Private Shared Function 页面位置(ByVal WFS As ClsSet, ByVal 位置 As Integer) As Single
+        WFS.W0.Range(位置, 位置 + 1).Select()
+        Return WFS.oWORD.Selection.Information(Word.WdInformation.wdHorizontalPositionRelativeToPage)
+    End Function
+
+    ' The front part (31.5 pt) is centred on the page (297.65 pt) within one space.
     <Fact>
     Public Sub 前部标题居中增减空格()
         Dim WFS As ClsSet = 段落("第一章  总则")
         Win32Api.段落中间插入空格使前部标题居中(WFS, 首段(WFS))
-        Assert.Equal("第一章" & Space(16) & "总则" & vbCr, 首段(WFS).Text)
+        Assert.Equal("第一章" & Space(33) & "总则" & vbCr, 首段(WFS).Text)
         Assert.Equal(Word.WdParagraphAlignment.wdAlignParagraphRight, 首段(WFS).ParagraphFormat.Alignment)
-        WFS.W0.Range(3, 4).Select()
-        Assert.InRange(CSng(WFS.oWORD.Selection.Information(Word.WdInformation.wdHorizontalPositionRelativeToTextBoundary)), 313.4 - 5.25, 313.4)
+        Assert.InRange(页面位置(WFS, 3) - 15.75, 297.65 - 5.25, 297.65 + 5.25)
 
-        WFS = 段落("第一章" & Space(30) & "总则")
+        WFS = 段落("第一章" & Space(60) & "总则")
         Win32Api.段落中间插入空格使前部标题居中(WFS, 首段(WFS))
-        Assert.Equal("第一章" & Space(15) & "总则" & vbCr, 首段(WFS).Text)
+        Assert.Equal("第一章" & Space(32) & "总则" & vbCr, 首段(WFS).Text)
+        Assert.InRange(页面位置(WFS, 3) - 15.75, 297.65 - 5.25, 297.65 + 5.25)
     End Sub
 
-    ' The back part ends where the code aims: half the page width plus half the width of the back
-    ' part and one space (about 311 pt, rounded as the code rounds positions).
+    ' The code measures the back part from the run's last space to the paragraph mark; that span
+    ' is centred on the page within one space.
     <Fact>
     Public Sub 后部标题居中增减空格()
         Dim WFS As ClsSet = 段落("第一章  总则")
         Win32Api.段落中间插入空格使后部标题居中(WFS, 首段(WFS))
-        Assert.Equal("第一章" & Space(50) & "总则" & vbCr, 首段(WFS).Text)
+        Assert.Equal("第一章" & Space(33) & "总则" & vbCr, 首段(WFS).Text)
         Assert.Equal(Word.WdParagraphAlignment.wdAlignParagraphLeft, 首段(WFS).ParagraphFormat.Alignment)
+        Assert.InRange((页面位置(WFS, 35) + 页面位置(WFS, 38)) / 2, 297.65 - 5.25, 297.65 + 5.25)
 
         WFS = 段落("第一章" & Space(60) & "总则")
         Win32Api.段落中间插入空格使后部标题居中(WFS, 首段(WFS))
-        Assert.Equal("第一章" & Space(49) & "总则" & vbCr, 首段(WFS).Text)
+        Assert.Equal("第一章" & Space(32) & "总则" & vbCr, 首段(WFS).Text)
     End Sub
 
-    ' In the first of two columns the front part aims at a quarter of the page width plus half its
-    ' width plus half a margin less a quarter of the column gap (204.3 pt): right-aligned in a
-    ' 197.15 pt column it never gets there, so spaces are only taken away, down to one.
+    ' In the first of two columns (90 to 287.15 pt) the front part is centred on the column
+    ' (188.575 pt) within one space: right-aligned with too many spaces, spaces are taken away.
     <Fact>
     Public Sub 两栏时前部标题按第一栏去掉空格()
-        Dim WFS As ClsSet = 段落("第一章" & Space(10) & "总则")
+        Dim WFS As ClsSet = 段落("第一章" & Space(20) & "总则")
         WFS.W0.Sections(1).PageSetup.TextColumns.SetCount(2)
         Win32Api.段落中间插入空格使前部标题居中(WFS, 首段(WFS))
-        Assert.Equal("第一章 总则" & vbCr, 首段(WFS).Text)
+        Assert.Equal("第一章" & Space(11) & "总则" & vbCr, 首段(WFS).Text)
+        Assert.InRange(页面位置(WFS, 3) - 15.75, 188.575 - 5.25, 188.575 + 5.25)
     End Sub
 End Class

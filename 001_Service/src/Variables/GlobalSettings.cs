@@ -33,7 +33,7 @@ namespace Service.Variables
             foreach (var obj in templates)
             {
                 res += "图表英文关键字：" + obj.TBEnKeyword + "|图表中文关键字：" + obj.TBZhKeyword +
-                        "|编号英文关键字：" + obj.NumEnKeyword + "|编号中文关键字：" + obj.NumZhKeyword;
+                        "|编号英文关键字：" + obj.NumEnKeyword + "|编号中文关键字：" + obj.NumZhKeyword + "；";
             }
             return res.Remove(res.Length - 1);
         }
