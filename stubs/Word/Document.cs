@@ -112,7 +112,7 @@ namespace Microsoft.Office.Interop.Word
             foreach (WeakReference<Range> reference in ranges)
             {
                 Range range;
-                reference.TryGetTarget(out range);
+                if (!reference.TryGetTarget(out range)) continue;
                 int start = range.Start >= b ? range.Start + delta : Math.Min(range.Start, a);
                 int end = range.End > b ? range.End + delta : range.End > a ? a + s.Length : range.End;
                 range.Move(start, Math.Max(start, end));

@@ -9,7 +9,6 @@ namespace Microsoft.Office.Interop.Word
     public enum WdInformation
     {
         wdHorizontalPositionRelativeToPage = 5,
-        wdHorizontalPositionRelativeToTextBoundary = 7,
         wdFirstCharacterLineNumber = 10,
         wdWithInTable = 12,
     }

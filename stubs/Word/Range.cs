@@ -96,12 +96,10 @@ namespace Microsoft.Office.Interop.Word
                     return Tables.Count > 0;
                 case WdInformation.wdFirstCharacterLineNumber:
                     return Doc.LineIndex(Doc.Layout(), start) + 1;
-                case WdInformation.wdHorizontalPositionRelativeToPage:
-                    // Text is laid out in the first column only, so the page position is the
-                    // margin-relative one moved by the left margin.
-                    return Doc.Position(start) + Doc.SetupOf(start).LeftMargin;
                 default:
-                    return Doc.Position(start);
+                    // The position relative to the page: text is laid out in the first column
+                    // only, so it is the position in the line moved by the left margin.
+                    return Doc.Position(start) + Doc.SetupOf(start).LeftMargin;
             }
         }
 

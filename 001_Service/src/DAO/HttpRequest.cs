@@ -13,7 +13,7 @@ namespace DAO
     public class HttpRequest
     {
         // The back-end server's address, from the program's .config (appSettings "ServerAddress").
-        public static string ServerAddress = ConfigurationManager.AppSettings["ServerAddress"] ?? "http://127.0.0.1:8080/";
+        public static string ServerAddress = ConfigurationManager.AppSettings["ServerAddress"];
 
         public static Dictionary<string, object> SendPostRequest(string action, Dictionary<string, string> args)
         {
