@@ -9,7 +9,9 @@ using System;
 using System.Collections.Generic;
 using System.Diagnostics;
 using System.IO;
+using System.Reflection;
 using System.Security.Cryptography;
+using System.Xml;
 using Xunit;
 
 [assembly: CollectionBehavior(DisableTestParallelization = true)]
@@ -106,12 +108,28 @@ namespace Service.Tests
         [Fact]
         public void TemplatesAreFoundByNameAndListed()
         {
+            // A new application domain holds GlobalSettings as a start leaves it, with no template yet.
+            AppDomain fresh = AppDomain.CreateDomain("fresh", null, AppDomain.CurrentDomain.SetupInformation);
+            try
+            {
+                fresh.DoCallBack(LookUpBeforeAnyTemplate);
+            }
+            finally
+            {
+                AppDomain.Unload(fresh);
+            }
             GlobalSettings.Templates = new Template { Name = "公文", TBZhKeyword = "图", TBEnKeyword = "Fig", NumZhKeyword = "第", NumEnKeyword = "No" };
             GlobalSettings.Templates = new Template { Name = "论文", TBZhKeyword = "表", TBEnKeyword = "Tab", NumZhKeyword = "章", NumEnKeyword = "Ch" };
             Assert.Equal("图表英文关键字：Tab|图表中文关键字：表|编号英文关键字：Ch|编号中文关键字：章", GlobalSettings.getTemplateByName("论文"));
             Assert.Null(GlobalSettings.getTemplateByName("无"));
             Assert.Equal("拥有模板:图表英文关键字：Fig|图表中文关键字：图|编号英文关键字：No|编号中文关键字：第；" +
                 "图表英文关键字：Tab|图表中文关键字：表|编号英文关键字：Ch|编号中文关键字：章", GlobalSettings.getTemplateOutline());
+        }
+
+        private static void LookUpBeforeAnyTemplate()
+        {
+            Assert.Null(GlobalSettings.getTemplateByName("公文"));
+            Assert.StartsWith("拥有模板", GlobalSettings.getTemplateOutline());
         }
 
         [Fact]
@@ -124,6 +142,17 @@ namespace Service.Tests
             Assert.False(head.fit("第二章 总则总则"));
             Assert.False(head.fit("总则"));
             Assert.False(head.fit("附录一章"));
+
+            // The sample template's head: its get and set sections fill the HeadNode.
+            XmlDocument sample = new XmlDocument();
+            sample.Load(Path.Combine(Paths.Root, "001_Service", "template.xml"));
+            HeadNode read = (HeadNode)typeof(Utils).Assembly.GetType("Service.template.ParseXML")
+                .GetMethod("makeHeadNode", BindingFlags.NonPublic | BindingFlags.Static)
+                .Invoke(null, new object[] { sample.SelectSingleNode("document/head") });
+            Assert.Equal(30, read.max);
+            Assert.Equal("标题1", read.getStyle());
+            Assert.True(read.fit("第三章 附则"));
+            Assert.False(read.fit("附则"));
         }
 
         [Fact]

@@ -49,8 +49,8 @@ Partial Public Class Win32Api
             Case 12  '紫色
                 Return ColorTranslator.FromWin32(RGB(128, 0, 128))
 
-            ' This case has no statement, so index 8 does not reach Case Else.
             Case 8 '白色
+                Return ColorTranslator.FromWin32(RGB(255, 255, 255))
 
             Case 7  '黄色
                 Return ColorTranslator.FromWin32(RGB(255, 255, 0))

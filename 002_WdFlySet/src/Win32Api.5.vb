@@ -157,13 +157,15 @@ Partial Public Class Win32Api
                     If (.Characters.First.ShapeRange.Count > 0) Then Exit While
                     .Characters.First.Text = String.Empty
                 Catch
+                    Exit While
                 End Try
             End While
             While InStr(WFS1.KeyWords.Str_空格和制表符, .Characters.Last.Previous.Text)  '始终删除段落末空格，改变换行位置
                 Try
-                    If (.Characters.Last.ShapeRange.Count > 0) Then Exit While
+                    If (.Characters.Last.Previous.ShapeRange.Count > 0) Then Exit While
                     .Characters.Last.Previous.Text = String.Empty
                 Catch
+                    Exit While
                 End Try
             End While
             For A = .Characters.Count - 1 To 2 Step -1               '寻找到最后一个连续空格

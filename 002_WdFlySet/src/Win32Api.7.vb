@@ -1520,14 +1520,14 @@ Partial Public Class Win32Api
                 WFS1.特殊字符_罗马123.Boolean_检查当前编号 = True
             End If
             If .C_企业化设置.纠错报告_一般字母编号检查 = True Then
-                WFS1.英文_ABC.Boolean_检查当前编号 = False
-                WFS1.英文_单圆括号ABC.Boolean_检查当前编号 = False
-                WFS1.英文_双圆括号ABC.Boolean_检查当前编号 = False
-                WFS1.英文_双方括号ABC.Boolean_检查当前编号 = False
-                WFS1.英文_小写abc.Boolean_检查当前编号 = False
-                WFS1.英文_小写单圆括号abc.Boolean_检查当前编号 = False
-                WFS1.英文_小写双圆括号abc.Boolean_检查当前编号 = False
-                WFS1.英文_小写双方括号abc.Boolean_检查当前编号 = False
+                WFS1.英文_ABC.Boolean_检查当前编号 = True
+                WFS1.英文_单圆括号ABC.Boolean_检查当前编号 = True
+                WFS1.英文_双圆括号ABC.Boolean_检查当前编号 = True
+                WFS1.英文_双方括号ABC.Boolean_检查当前编号 = True
+                WFS1.英文_小写abc.Boolean_检查当前编号 = True
+                WFS1.英文_小写单圆括号abc.Boolean_检查当前编号 = True
+                WFS1.英文_小写双圆括号abc.Boolean_检查当前编号 = True
+                WFS1.英文_小写双方括号abc.Boolean_检查当前编号 = True
             End If
         End With
 

@@ -11,18 +11,18 @@ Partial Public Class Win32Api
     Private Shared WFS As ClsSet
     Private Shared Pri_Find_RangeObj As Object
 
-    Public Declare Function FreeLibrary Lib "kernel32" (ByVal hLibModule As Long) As Long
+    Public Declare Function FreeLibrary Lib "kernel32" (ByVal hLibModule As IntPtr) As Integer
     ''' <summary>
     ''' Declare without a charset modifier marshals String as ANSI, which matches the "A" entry
     ''' point named in Alias.
     ''' </summary>
-    Public Declare Function LoadLibrary Lib "kernel32" Alias "LoadLibraryA" (ByVal lpLibFileName As String) As Long
+    Public Declare Function LoadLibrary Lib "kernel32" Alias "LoadLibraryA" (ByVal lpLibFileName As String) As IntPtr
     ''' <summary>
     ''' GetProcAddress accepts only an ANSI procedure name, and the default ANSI marshaling of
     ''' Declare supplies that.
     ''' </summary>
-    Public Declare Function GetProcAddress Lib "kernel32" (ByVal hModule As Long, ByVal lpProcName As String) As Long
-    Public Declare Function CallWindowProc Lib "user32" Alias "CallWindowProcA" (ByVal lpPrevWndFunc As Long, ByVal hWnd As Long, ByVal Msg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Long
+    Public Declare Function GetProcAddress Lib "kernel32" (ByVal hModule As IntPtr, ByVal lpProcName As String) As IntPtr
+    Public Declare Function CallWindowProc Lib "user32" Alias "CallWindowProcA" (ByVal lpPrevWndFunc As IntPtr, ByVal hWnd As IntPtr, ByVal Msg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As IntPtr
 
     ''' <summary>
     ''' Builds a 2-pixel Fixed3D label as a horizontal separator. It is not added to frm.Controls,

@@ -103,6 +103,14 @@ Public Class 格式_歧义编号
                     End If
                 End With
 
+                With 中文_双圆括号一二三CheckBox
+                    .Checked = WFS.中文_双圆括号一二三.Boolean_是否处理
+                    If WFS.中文_双圆括号一二三.Boolean_忽略处理 Or WFS.中文_双圆括号一二三.Boolean_模糊处理 Then
+                        .CheckState = CheckState.Indeterminate
+                    End If
+                End With
+                歧义编号中文_双圆括号一二三低级别CheckBox.Checked = WFS.歧义编号中文_双圆括号一二三低级别.Boolean_是否处理
+
                 With 数字_123CheckBox
                     .Enabled = WFS.数字_123.Boolean_是否显示
                     If .Enabled Then

@@ -36,6 +36,8 @@ Public Class 歧义编号界面Tests
         WFS.数字_123.Word_Paragraphs.OutlineLevel = Word.WdOutlineLevel.wdOutlineLevel3
         WFS.数字_123.Color_颜色 = Color.Blue
         WFS.中文_一二三.Boolean_忽略处理 = True
+        WFS.中文_双圆括号一二三.Boolean_模糊处理 = True
+        WFS.歧义编号中文_双圆括号一二三低级别.Boolean_是否处理 = True
         WFS.C_章与节.数字_123高级别判断条件1 = True
         WFS.C_章与节.数字_123高级别判断条件4 = True
         WFS.歧义编号数字_123低级别.Boolean_是否处理 = True
@@ -82,6 +84,10 @@ Public Class 歧义编号界面Tests
         Assert.False(WFS.数字_123.Boolean_是否处理)
         ' An indeterminate box leaves its format as loaded.
         Assert.True(WFS.中文_一二三.Boolean_忽略处理)
+        ' The hidden (一) boxes keep what was loaded.
+        Assert.True(WFS.中文_双圆括号一二三.Boolean_是否处理)
+        Assert.True(WFS.中文_双圆括号一二三.Boolean_模糊处理)
+        Assert.True(WFS.歧义编号中文_双圆括号一二三低级别.Boolean_是否处理)
         Assert.True(WFS.C_章与节.数字_123高级别判断条件2)
         Assert.False(WFS.C_章与节.数字_123高级别判断条件4)
         Assert.True(WFS.C_章与节.中文_一二三高级别模糊判断)

@@ -74,6 +74,12 @@ Public Class 段落整形Tests
         WFS = 段落("第一章" & Space(60) & "总则")
         Win32Api.段落中间插入空格使后部标题居中(WFS, 首段(WFS))
         Assert.Equal("第一章" & Space(32) & "总则" & vbCr, 首段(WFS).Text)
+
+        ' A trailing space with a shape anchored to it stays, and so does the paragraph.
+        WFS = 段落("第一章  总则 ")
+        首段(WFS).ShapeRange.Add(首段(WFS).Characters.Item(8))
+        Win32Api.段落中间插入空格使后部标题居中(WFS, 首段(WFS))
+        Assert.Equal("第一章  总则 " & vbCr, 首段(WFS).Text)
     End Sub
 
     ' In the first of two columns (90 to 287.15 pt) the front part is centred on the column

@@ -53,7 +53,7 @@ Public Class 纠错检查Tests
             {"纠错报告_图表编号检查", {"中文_图标题", "中文_表标题"}},
             {"纠错报告_中文编号检查", {"中文_一二三", "中文_单圆括号一二三", "中文_双圆括号一二三", "中文_双方括号一二三"}},
             {"纠错报告_一般数字编号检查", {"数字_123", "数字_单圆括号123", "数字_双圆括号123", "数字_双方括号123", "特殊字符_圈123", "特殊字符_罗马123"}},
-            {"纠错报告_一般字母编号检查", {}}}
+            {"纠错报告_一般字母编号检查", {"英文_ABC", "英文_单圆括号ABC", "英文_双圆括号ABC", "英文_双方括号ABC", "英文_小写abc", "英文_小写单圆括号abc", "英文_小写双圆括号abc", "英文_小写双方括号abc"}}}
         For Each 项 In 设置
             Dim WFS As New ClsSet
             For Each 格式 As String In {"英文_Fig", "英文_Tab", "英文_ABC", "英文_小写双方括号abc"}
@@ -63,7 +63,7 @@ Public Class 纠错检查Tests
             Win32Api.初始化_纠错检查(WFS)
             Dim 打开 As String() = 检查开关(WFS).Where(Function(p) p.Value).Select(Function(p) p.Key).ToArray
             Dim 应开 As New List(Of String)(项.Value)
-            ' The figure setting turns the English captions off, the letter setting every letter style.
+            ' The figure setting turns the English captions off.
             If 项.Key <> "纠错报告_图表编号检查" Then 应开.AddRange({"英文_Tab", "英文_Fig"})
             If 项.Key <> "纠错报告_一般字母编号检查" Then 应开.AddRange({"英文_ABC", "英文_小写双方括号abc"})
             Assert.Equal(应开.OrderBy(Function(s) s), 打开.OrderBy(Function(s) s))

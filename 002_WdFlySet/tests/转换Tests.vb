@@ -23,7 +23,7 @@ Public Class 转换Tests
         Assert.Equal(Color.FromArgb(192, 192, 192).ToArgb, Win32Api.ColorIndexToRGB(16).ToArgb)
         Assert.Equal(Color.White.ToArgb, Win32Api.ColorIndexToRGB(0).ToArgb)
         Assert.Equal(Color.White.ToArgb, Win32Api.ColorIndexToRGB(17).ToArgb)
-        Assert.Equal(Color.Empty, Win32Api.ColorIndexToRGB(8))
+        Assert.Equal(Color.White.ToArgb, Win32Api.ColorIndexToRGB(8).ToArgb)
     End Sub
 
     <Fact>

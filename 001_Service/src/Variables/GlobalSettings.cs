@@ -7,7 +7,7 @@ namespace Service.Variables
     {
 
 
-        private static List<Template> templates;
+        private static List<Template> templates = new List<Template>();
 
         //添加模板
         public static Template Templates { set { if (templates == null) { templates = new List<Variables.Template>(); } templates.Add(value); } }

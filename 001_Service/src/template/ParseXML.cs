@@ -100,17 +100,17 @@ namespace Service.template
             if (get != null)
             {
                 destNode = get.SelectSingleNode("regular");
-                if (destNode != null && destNode.Value != null)
+                if (destNode != null && destNode.InnerText != null)
                 {
-                    headNode.setRegular(destNode.Value);
+                    headNode.setRegular(destNode.InnerText);
                     destNode = null;
                 }
                 destNode = get.SelectSingleNode("maxlength");
-                if (destNode != null && destNode.Value != null)
+                if (destNode != null && destNode.InnerText != null)
                 {
                     // int.Parse throws FormatException on a non-numeric maxlength and
                     // OverflowException beyond the int range.
-                    headNode.max = int.Parse(destNode.Value);
+                    headNode.max = int.Parse(destNode.InnerText);
                     destNode = null;
                 }
             }
@@ -119,9 +119,9 @@ namespace Service.template
             {
 
                 destNode = set.SelectSingleNode("style");
-                if (destNode != null && destNode.Value != null)
+                if (destNode != null && destNode.InnerText != null)
                 {
-                    headNode.setStyle(destNode.Value);
+                    headNode.setStyle(destNode.InnerText);
                     destNode = null;
                 }
             }

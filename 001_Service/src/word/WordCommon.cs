@@ -40,11 +40,12 @@ namespace Service.word
         {
             try
             {
-                RegistryKey officeKey = machineKey.OpenSubKey("Software").OpenSubKey("Microsoft").OpenSubKey("Office").OpenSubKey(strVersion).OpenSubKey("Word").OpenSubKey("InstallRoot");
+                RegistryKey officeKey = machineKey.OpenSubKey("Software\\Microsoft\\Office\\" + strVersion + "\\Word\\InstallRoot");
                 if (officeKey == null)
                 {
                     return false;
                 }
+                officeKey.Close();
                 return true;
             }
             catch (Exception ex)
