@@ -10,7 +10,7 @@ namespace Service.Variables
         private static List<Template> templates = new List<Template>();
 
         //添加模板
-        public static Template Templates { set { if (templates == null) { templates = new List<Variables.Template>(); } templates.Add(value); } }
+        public static Template Templates { set { templates.Add(value); } }
 
         //根据名称查询
         public static string getTemplateByName(String name)

@@ -100,13 +100,13 @@ namespace Service.template
             if (get != null)
             {
                 destNode = get.SelectSingleNode("regular");
-                if (destNode != null && destNode.InnerText != null)
+                if (destNode != null)
                 {
                     headNode.setRegular(destNode.InnerText);
                     destNode = null;
                 }
                 destNode = get.SelectSingleNode("maxlength");
-                if (destNode != null && destNode.InnerText != null)
+                if (destNode != null)
                 {
                     // int.Parse throws FormatException on a non-numeric maxlength and
                     // OverflowException beyond the int range.
@@ -119,7 +119,7 @@ namespace Service.template
             {
 
                 destNode = set.SelectSingleNode("style");
-                if (destNode != null && destNode.InnerText != null)
+                if (destNode != null)
                 {
                     headNode.setStyle(destNode.InnerText);
                     destNode = null;
