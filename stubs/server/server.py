@@ -1,7 +1,7 @@
 #!/usr/bin/env python3
 """Stand-in for the product's back-end server, which cannot be had here.
 
-Written from the calls that 001_Service makes: every request is a form post to the action's
+Written from the calls that Service makes: every request is a form post to the action's
 path, every reply a JSON object {"status": bool, "extra": {...}}. State lives in memory.
 Sign-in and billing are plain stand-ins: a new account's balance is 0, so the paid calls
 refuse; only a line "balance <account> <amount>" on this program's standard input (a test's

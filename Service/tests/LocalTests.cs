@@ -43,7 +43,7 @@ namespace Service.Tests
         [Fact]
         public void StartPrintsTheNodeNamesOfTheTemplate()
         {
-            string sample = File.ReadAllText(Path.Combine(Paths.Root, "001_Service", "template.xml"));
+            string sample = File.ReadAllText(Path.Combine(Paths.Root, "Service", "template.xml"));
             Assert.Equal("chaptersectionparagraph#textappendix", RunService(sample));
             // A byte-order mark is honoured; head, content and comments print nothing.
             Assert.Equal("partbody#text", RunService("\uFEFF<document><head><get/></head><part><content/><!-- c --><body>t</body></part></document>"));
@@ -145,7 +145,7 @@ namespace Service.Tests
 
             // The sample template's head: its get and set sections fill the HeadNode.
             XmlDocument sample = new XmlDocument();
-            sample.Load(Path.Combine(Paths.Root, "001_Service", "template.xml"));
+            sample.Load(Path.Combine(Paths.Root, "Service", "template.xml"));
             HeadNode read = (HeadNode)typeof(Utils).Assembly.GetType("Service.template.ParseXML")
                 .GetMethod("makeHeadNode", BindingFlags.NonPublic | BindingFlags.Static)
                 .Invoke(null, new object[] { sample.SelectSingleNode("document/head") });
