@@ -488,7 +488,6 @@ Partial Public Class Win32Api
                 If iLenth = 0 Then
                     iLenth = InStr(iStart + 1, 格式字符串, " ")
                     While iLenth > 0 And iLenth < 格式字符串.Length
-                        Dim 对比字符 As Char = 格式字符串.Chars(iLenth)
                         If (InStr("abcdefghijklmnopqrstuvwxyzABCDEFGHIJKLMNOPQRSTUVWXYZ0123456789", 格式字符串.Chars(iLenth)) > 0) Then
                             iLenth += 1
                         Else
@@ -547,7 +546,6 @@ Partial Public Class Win32Api
     ''' Returns String.Empty when none is found.
     ''' </summary>
     Public Shared Function 确认字符参数是否存在(ByVal 格式字符串 As String, ByVal 参数名称 As String) As String
-        Dim Str_参数值 As String = String.Empty
         If InStr(参数名称, "|") > 0 Then
             Dim 字符串数组() As String = Split(参数名称, "|")
             For Each 元素 As String In 字符串数组
@@ -560,20 +558,19 @@ Partial Public Class Win32Api
                 Return 参数名称.Trim
             End If
         End If
-        Return Str_参数值
+        Return String.Empty
     End Function
     ''' <summary>
     ''' Tri-state result: Checked if 参数名称 occurs, even when 非参数名称 also occurs. Unchecked only if
     ''' 非参数名称 occurs. Indeterminate otherwise.
     ''' </summary>
     Public Shared Function 确认布尔参数是否存在(ByVal 格式字符串 As String, ByVal 参数名称 As String, ByVal 非参数名称 As String) As CheckState
-        Dim cs_参数 As CheckState = CheckState.Indeterminate
         If InStr(格式字符串, 参数名称) > 0 Then
             Return CheckState.Checked
         ElseIf InStr(格式字符串, 非参数名称) > 0 And Len(非参数名称) > 0 Then
             Return CheckState.Unchecked
         Else
-            Return cs_参数
+            Return CheckState.Indeterminate
         End If
     End Function
 #End Region

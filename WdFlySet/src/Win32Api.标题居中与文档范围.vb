@@ -326,8 +326,7 @@ Partial Public Class Win32Api
         ' CInt rounds halves to the nearest even integer, so 2.25 becomes 2.2. Str always uses a
         ' period and puts a leading space before non-negative values, which Trim removes. Whole
         ' values come out without ".0", e.g. 8 gives "8".
-        Dim str小数 As String = Trim(Str(CInt(dbl小数 * 10) / 10))
-        Return str小数
+        Return Trim(Str(CInt(dbl小数 * 10) / 10))
     End Function
 
 

@@ -72,36 +72,35 @@ Partial Public Class Win32Api
     ''' 范围 = 5.
     ''' </summary>
     Public Shared Sub C_选择区域_Tables(ByVal WFS1 As ClsSet)
-        Dim Pw As ClsSet = WFS1
         If WFS1.Chk_限于选定区域 Then
             Try
                 ' Range(0, End) fails when End lies past the document end, so the selection end is
                 ' clamped first. This step must stay ahead of the counts that use it.
-                If Pw.C_选择区域.Rng_选择范围.End > WFS1.W0.Range.End Then
-                    Pw.C_选择区域.Rng_选择范围.SetRange(Pw.C_选择区域.Rng_选择范围.Start, WFS1.W0.Range.End)
+                If WFS1.C_选择区域.Rng_选择范围.End > WFS1.W0.Range.End Then
+                    WFS1.C_选择区域.Rng_选择范围.SetRange(WFS1.C_选择区域.Rng_选择范围.Start, WFS1.W0.Range.End)
                 End If
-                Pw.C_选择区域.Count_Tables_前部 = Pw.C_选择区域.Rng_前部范围.Tables.Count
-                Pw.C_选择区域.Count_Tables_范围 = WFS1.W0.Range(0, Pw.C_选择区域.Rng_选择范围.End).Tables.Count
-                Pw.C_选择区域.Obj_Tables = Pw.C_选择区域.Rng_选择范围.Tables
+                WFS1.C_选择区域.Count_Tables_前部 = WFS1.C_选择区域.Rng_前部范围.Tables.Count
+                WFS1.C_选择区域.Count_Tables_范围 = WFS1.W0.Range(0, WFS1.C_选择区域.Rng_选择范围.End).Tables.Count
+                WFS1.C_选择区域.Obj_Tables = WFS1.C_选择区域.Rng_选择范围.Tables
                 ' This fallback applies only when the count from the document start is zero. It
                 ' then uses the selection's own collection.
-                If Pw.C_选择区域.Count_Tables_范围 = 0 Then
-                    Pw.C_选择区域.Count_Tables_范围 = Pw.C_选择区域.Obj_Tables.Count
+                If WFS1.C_选择区域.Count_Tables_范围 = 0 Then
+                    WFS1.C_选择区域.Count_Tables_范围 = WFS1.C_选择区域.Obj_Tables.Count
                 End If
             Catch
                 ' Any failure in the Try lands here and counts the whole document with nothing in
                 ' front, the same as the unrestricted branch.
                 WFS1.C_选择区域.Rng_选择范围 = WFS1.W0.Range
-                Pw.C_选择区域.Count_Tables_前部 = 0
-                Pw.C_选择区域.Count_Tables_范围 = WFS1.W0.Range.Tables.Count
-                Pw.C_选择区域.Obj_Tables = WFS1.W0.Range.Tables
+                WFS1.C_选择区域.Count_Tables_前部 = 0
+                WFS1.C_选择区域.Count_Tables_范围 = WFS1.W0.Range.Tables.Count
+                WFS1.C_选择区域.Obj_Tables = WFS1.W0.Range.Tables
             End Try
         Else
             ' Without the restriction, nothing counts as in front and the whole document is
             ' counted.
-            Pw.C_选择区域.Count_Tables_前部 = 0
-            Pw.C_选择区域.Count_Tables_范围 = WFS1.W0.Range.Tables.Count
-            Pw.C_选择区域.Obj_Tables = WFS1.W0.Range.Tables
+            WFS1.C_选择区域.Count_Tables_前部 = 0
+            WFS1.C_选择区域.Count_Tables_范围 = WFS1.W0.Range.Tables.Count
+            WFS1.C_选择区域.Obj_Tables = WFS1.W0.Range.Tables
         End If
     End Sub
 
@@ -110,28 +109,27 @@ Partial Public Class Win32Api
     ''' This follows the same steps and rules as C_选择区域_Tables, applied to equations (OMaths).
     ''' </summary>
     Public Shared Sub C_选择区域_OMaths(ByVal WFS1 As ClsSet)
-        Dim Pw As ClsSet = WFS1
         If WFS1.Chk_限于选定区域 Then
             Try
-                If Pw.C_选择区域.Rng_选择范围.End > WFS1.W0.Range.End Then
-                    Pw.C_选择区域.Rng_选择范围.SetRange(Pw.C_选择区域.Rng_选择范围.Start, WFS1.W0.Range.End)
+                If WFS1.C_选择区域.Rng_选择范围.End > WFS1.W0.Range.End Then
+                    WFS1.C_选择区域.Rng_选择范围.SetRange(WFS1.C_选择区域.Rng_选择范围.Start, WFS1.W0.Range.End)
                 End If
-                Pw.C_选择区域.Count_OMaths_前部 = Pw.C_选择区域.Rng_前部范围.OMaths.Count
-                Pw.C_选择区域.Count_OMaths_范围 = WFS1.W0.Range(0, Pw.C_选择区域.Rng_选择范围.End).OMaths.Count
-                Pw.C_选择区域.Obj_OMaths = Pw.C_选择区域.Rng_选择范围.OMaths
-                If Pw.C_选择区域.Count_OMaths_范围 = 0 Then
-                    Pw.C_选择区域.Count_OMaths_范围 = Pw.C_选择区域.Obj_OMaths.Count
+                WFS1.C_选择区域.Count_OMaths_前部 = WFS1.C_选择区域.Rng_前部范围.OMaths.Count
+                WFS1.C_选择区域.Count_OMaths_范围 = WFS1.W0.Range(0, WFS1.C_选择区域.Rng_选择范围.End).OMaths.Count
+                WFS1.C_选择区域.Obj_OMaths = WFS1.C_选择区域.Rng_选择范围.OMaths
+                If WFS1.C_选择区域.Count_OMaths_范围 = 0 Then
+                    WFS1.C_选择区域.Count_OMaths_范围 = WFS1.C_选择区域.Obj_OMaths.Count
                 End If
             Catch
                 WFS1.C_选择区域.Rng_选择范围 = WFS1.W0.Range
-                Pw.C_选择区域.Count_OMaths_前部 = 0
-                Pw.C_选择区域.Count_OMaths_范围 = WFS1.W0.Range.OMaths.Count
-                Pw.C_选择区域.Obj_OMaths = WFS1.W0.Range.OMaths
+                WFS1.C_选择区域.Count_OMaths_前部 = 0
+                WFS1.C_选择区域.Count_OMaths_范围 = WFS1.W0.Range.OMaths.Count
+                WFS1.C_选择区域.Obj_OMaths = WFS1.W0.Range.OMaths
             End Try
         Else
-            Pw.C_选择区域.Count_OMaths_前部 = 0
-            Pw.C_选择区域.Count_OMaths_范围 = WFS1.W0.Range.OMaths.Count
-            Pw.C_选择区域.Obj_OMaths = WFS1.W0.Range.OMaths
+            WFS1.C_选择区域.Count_OMaths_前部 = 0
+            WFS1.C_选择区域.Count_OMaths_范围 = WFS1.W0.Range.OMaths.Count
+            WFS1.C_选择区域.Obj_OMaths = WFS1.W0.Range.OMaths
         End If
     End Sub
 
@@ -140,28 +138,27 @@ Partial Public Class Win32Api
     ''' This follows the same steps as C_选择区域_Tables, applied to inline pictures.
     ''' </summary>
     Public Shared Sub C_选择区域_InlineShapes(ByVal WFS1 As ClsSet)
-        Dim Pw As ClsSet = WFS1
         If WFS1.Chk_限于选定区域 Then
             Try
-                If Pw.C_选择区域.Rng_选择范围.End > WFS1.W0.Range.End Then
-                    Pw.C_选择区域.Rng_选择范围.SetRange(Pw.C_选择区域.Rng_选择范围.Start, WFS1.W0.Range.End)
+                If WFS1.C_选择区域.Rng_选择范围.End > WFS1.W0.Range.End Then
+                    WFS1.C_选择区域.Rng_选择范围.SetRange(WFS1.C_选择区域.Rng_选择范围.Start, WFS1.W0.Range.End)
                 End If
-                Pw.C_选择区域.Count_InlineShapes_前部 = Pw.C_选择区域.Rng_前部范围.InlineShapes.Count
-                Pw.C_选择区域.Count_InlineShapes_范围 = WFS1.W0.Range(0, Pw.C_选择区域.Rng_选择范围.End).InlineShapes.Count
-                Pw.C_选择区域.Obj_InlineShapes = Pw.C_选择区域.Rng_选择范围.InlineShapes
-                If Pw.C_选择区域.Count_InlineShapes_范围 = 0 Then
-                    Pw.C_选择区域.Count_InlineShapes_范围 = Pw.C_选择区域.Obj_InlineShapes.Count
+                WFS1.C_选择区域.Count_InlineShapes_前部 = WFS1.C_选择区域.Rng_前部范围.InlineShapes.Count
+                WFS1.C_选择区域.Count_InlineShapes_范围 = WFS1.W0.Range(0, WFS1.C_选择区域.Rng_选择范围.End).InlineShapes.Count
+                WFS1.C_选择区域.Obj_InlineShapes = WFS1.C_选择区域.Rng_选择范围.InlineShapes
+                If WFS1.C_选择区域.Count_InlineShapes_范围 = 0 Then
+                    WFS1.C_选择区域.Count_InlineShapes_范围 = WFS1.C_选择区域.Obj_InlineShapes.Count
                 End If
             Catch
                 WFS1.C_选择区域.Rng_选择范围 = WFS1.W0.Range
-                Pw.C_选择区域.Count_InlineShapes_前部 = 0
-                Pw.C_选择区域.Count_InlineShapes_范围 = WFS1.W0.Range.InlineShapes.Count
-                Pw.C_选择区域.Obj_InlineShapes = WFS1.W0.Range.InlineShapes
+                WFS1.C_选择区域.Count_InlineShapes_前部 = 0
+                WFS1.C_选择区域.Count_InlineShapes_范围 = WFS1.W0.Range.InlineShapes.Count
+                WFS1.C_选择区域.Obj_InlineShapes = WFS1.W0.Range.InlineShapes
             End Try
         Else
-            Pw.C_选择区域.Count_InlineShapes_前部 = 0
-            Pw.C_选择区域.Count_InlineShapes_范围 = WFS1.W0.Range.InlineShapes.Count
-            Pw.C_选择区域.Obj_InlineShapes = WFS1.W0.Range.InlineShapes
+            WFS1.C_选择区域.Count_InlineShapes_前部 = 0
+            WFS1.C_选择区域.Count_InlineShapes_范围 = WFS1.W0.Range.InlineShapes.Count
+            WFS1.C_选择区域.Obj_InlineShapes = WFS1.W0.Range.InlineShapes
         End If
     End Sub
 
@@ -171,28 +168,27 @@ Partial Public Class Win32Api
     ''' each range, instead of a Shapes collection.
     ''' </summary>
     Public Shared Sub C_选择区域_Shapes(ByVal WFS1 As ClsSet)
-        Dim Pw As ClsSet = WFS1
         If WFS1.Chk_限于选定区域 Then
             Try
-                If Pw.C_选择区域.Rng_选择范围.End > WFS1.W0.Range.End Then
-                    Pw.C_选择区域.Rng_选择范围.SetRange(Pw.C_选择区域.Rng_选择范围.Start, WFS1.W0.Range.End)
+                If WFS1.C_选择区域.Rng_选择范围.End > WFS1.W0.Range.End Then
+                    WFS1.C_选择区域.Rng_选择范围.SetRange(WFS1.C_选择区域.Rng_选择范围.Start, WFS1.W0.Range.End)
                 End If
-                Pw.C_选择区域.Count_Shapes_前部 = Pw.C_选择区域.Rng_前部范围.ShapeRange.Count
-                Pw.C_选择区域.Count_Shapes_范围 = WFS1.W0.Range(0, Pw.C_选择区域.Rng_选择范围.End).ShapeRange.Count
-                Pw.C_选择区域.Obj_Shapes = Pw.C_选择区域.Rng_选择范围.ShapeRange
-                If Pw.C_选择区域.Count_Shapes_范围 = 0 Then
-                    Pw.C_选择区域.Count_Shapes_范围 = Pw.C_选择区域.Obj_Shapes.Count
+                WFS1.C_选择区域.Count_Shapes_前部 = WFS1.C_选择区域.Rng_前部范围.ShapeRange.Count
+                WFS1.C_选择区域.Count_Shapes_范围 = WFS1.W0.Range(0, WFS1.C_选择区域.Rng_选择范围.End).ShapeRange.Count
+                WFS1.C_选择区域.Obj_Shapes = WFS1.C_选择区域.Rng_选择范围.ShapeRange
+                If WFS1.C_选择区域.Count_Shapes_范围 = 0 Then
+                    WFS1.C_选择区域.Count_Shapes_范围 = WFS1.C_选择区域.Obj_Shapes.Count
                 End If
             Catch
                 WFS1.C_选择区域.Rng_选择范围 = WFS1.W0.Range
-                Pw.C_选择区域.Count_Shapes_前部 = 0
-                Pw.C_选择区域.Count_Shapes_范围 = WFS1.W0.Range.ShapeRange.Count
-                Pw.C_选择区域.Obj_Shapes = WFS1.W0.Range.ShapeRange
+                WFS1.C_选择区域.Count_Shapes_前部 = 0
+                WFS1.C_选择区域.Count_Shapes_范围 = WFS1.W0.Range.ShapeRange.Count
+                WFS1.C_选择区域.Obj_Shapes = WFS1.W0.Range.ShapeRange
             End Try
         Else
-            Pw.C_选择区域.Count_Shapes_前部 = 0
-            Pw.C_选择区域.Count_Shapes_范围 = WFS1.W0.Range.ShapeRange.Count
-            Pw.C_选择区域.Obj_Shapes = WFS1.W0.Range.ShapeRange
+            WFS1.C_选择区域.Count_Shapes_前部 = 0
+            WFS1.C_选择区域.Count_Shapes_范围 = WFS1.W0.Range.ShapeRange.Count
+            WFS1.C_选择区域.Obj_Shapes = WFS1.W0.Range.ShapeRange
         End If
     End Sub
 
@@ -201,28 +197,27 @@ Partial Public Class Win32Api
     ''' only partly covers is still counted.
     ''' </summary>
     Public Shared Sub C_选择区域_Sections(ByVal WFS1 As ClsSet)
-        Dim Pw As ClsSet = WFS1
         If WFS1.Chk_限于选定区域 Then
             Try
-                If Pw.C_选择区域.Rng_选择范围.End > WFS1.W0.Range.End Then
-                    Pw.C_选择区域.Rng_选择范围.SetRange(Pw.C_选择区域.Rng_选择范围.Start, WFS1.W0.Range.End)
+                If WFS1.C_选择区域.Rng_选择范围.End > WFS1.W0.Range.End Then
+                    WFS1.C_选择区域.Rng_选择范围.SetRange(WFS1.C_选择区域.Rng_选择范围.Start, WFS1.W0.Range.End)
                 End If
-                Pw.C_选择区域.Count_Sections_前部 = Pw.C_选择区域.Rng_前部范围.Sections.Count
-                Pw.C_选择区域.Count_Sections_范围 = WFS1.W0.Range(0, Pw.C_选择区域.Rng_选择范围.End).Sections.Count
-                Pw.C_选择区域.Obj_Sections = Pw.C_选择区域.Rng_选择范围.Sections
-                If Pw.C_选择区域.Count_Sections_范围 = 0 Then
-                    Pw.C_选择区域.Count_Sections_范围 = Pw.C_选择区域.Obj_Sections.Count
+                WFS1.C_选择区域.Count_Sections_前部 = WFS1.C_选择区域.Rng_前部范围.Sections.Count
+                WFS1.C_选择区域.Count_Sections_范围 = WFS1.W0.Range(0, WFS1.C_选择区域.Rng_选择范围.End).Sections.Count
+                WFS1.C_选择区域.Obj_Sections = WFS1.C_选择区域.Rng_选择范围.Sections
+                If WFS1.C_选择区域.Count_Sections_范围 = 0 Then
+                    WFS1.C_选择区域.Count_Sections_范围 = WFS1.C_选择区域.Obj_Sections.Count
                 End If
             Catch
                 WFS1.C_选择区域.Rng_选择范围 = WFS1.W0.Range
-                Pw.C_选择区域.Count_Sections_前部 = 0
-                Pw.C_选择区域.Count_Sections_范围 = WFS1.W0.Range.Sections.Count
-                Pw.C_选择区域.Obj_Sections = WFS1.W0.Range.Sections
+                WFS1.C_选择区域.Count_Sections_前部 = 0
+                WFS1.C_选择区域.Count_Sections_范围 = WFS1.W0.Range.Sections.Count
+                WFS1.C_选择区域.Obj_Sections = WFS1.W0.Range.Sections
             End Try
         Else
-            Pw.C_选择区域.Count_Sections_前部 = 0
-            Pw.C_选择区域.Count_Sections_范围 = WFS1.W0.Range.Sections.Count
-            Pw.C_选择区域.Obj_Sections = WFS1.W0.Range.Sections
+            WFS1.C_选择区域.Count_Sections_前部 = 0
+            WFS1.C_选择区域.Count_Sections_范围 = WFS1.W0.Range.Sections.Count
+            WFS1.C_选择区域.Obj_Sections = WFS1.W0.Range.Sections
         End If
     End Sub
 
@@ -230,28 +225,27 @@ Partial Public Class Win32Api
     ''' This follows the same steps as C_选择区域_Tables, applied to fields.
     ''' </summary>
     Public Shared Sub C_选择区域_Fields(ByVal WFS1 As ClsSet)
-        Dim Pw As ClsSet = WFS1
         If WFS1.Chk_限于选定区域 Then
             Try
-                If Pw.C_选择区域.Rng_选择范围.End > WFS1.W0.Range.End Then
-                    Pw.C_选择区域.Rng_选择范围.SetRange(Pw.C_选择区域.Rng_选择范围.Start, WFS1.W0.Range.End)
+                If WFS1.C_选择区域.Rng_选择范围.End > WFS1.W0.Range.End Then
+                    WFS1.C_选择区域.Rng_选择范围.SetRange(WFS1.C_选择区域.Rng_选择范围.Start, WFS1.W0.Range.End)
                 End If
-                Pw.C_选择区域.Count_Fields_前部 = Pw.C_选择区域.Rng_前部范围.Fields.Count
-                Pw.C_选择区域.Count_Fields_范围 = WFS1.W0.Range(0, Pw.C_选择区域.Rng_选择范围.End).Fields.Count
-                Pw.C_选择区域.Obj_Fields = Pw.C_选择区域.Rng_选择范围.Fields
-                If Pw.C_选择区域.Count_Fields_范围 = 0 Then
-                    Pw.C_选择区域.Count_Fields_范围 = Pw.C_选择区域.Obj_Fields.Count
+                WFS1.C_选择区域.Count_Fields_前部 = WFS1.C_选择区域.Rng_前部范围.Fields.Count
+                WFS1.C_选择区域.Count_Fields_范围 = WFS1.W0.Range(0, WFS1.C_选择区域.Rng_选择范围.End).Fields.Count
+                WFS1.C_选择区域.Obj_Fields = WFS1.C_选择区域.Rng_选择范围.Fields
+                If WFS1.C_选择区域.Count_Fields_范围 = 0 Then
+                    WFS1.C_选择区域.Count_Fields_范围 = WFS1.C_选择区域.Obj_Fields.Count
                 End If
             Catch
                 WFS1.C_选择区域.Rng_选择范围 = WFS1.W0.Range
-                Pw.C_选择区域.Count_Fields_前部 = 0
-                Pw.C_选择区域.Count_Fields_范围 = WFS1.W0.Range.Fields.Count
-                Pw.C_选择区域.Obj_Fields = WFS1.W0.Range.Fields
+                WFS1.C_选择区域.Count_Fields_前部 = 0
+                WFS1.C_选择区域.Count_Fields_范围 = WFS1.W0.Range.Fields.Count
+                WFS1.C_选择区域.Obj_Fields = WFS1.W0.Range.Fields
             End Try
         Else
-            Pw.C_选择区域.Count_Fields_前部 = 0
-            Pw.C_选择区域.Count_Fields_范围 = WFS1.W0.Range.Fields.Count
-            Pw.C_选择区域.Obj_Fields = WFS1.W0.Range.Fields
+            WFS1.C_选择区域.Count_Fields_前部 = 0
+            WFS1.C_选择区域.Count_Fields_范围 = WFS1.W0.Range.Fields.Count
+            WFS1.C_选择区域.Obj_Fields = WFS1.W0.Range.Fields
         End If
     End Sub
 
@@ -259,28 +253,27 @@ Partial Public Class Win32Api
     ''' This follows the same steps as C_选择区域_Tables, applied to hyperlinks.
     ''' </summary>
     Public Shared Sub C_选择区域_Hyperlinks(ByVal WFS1 As ClsSet)
-        Dim Pw As ClsSet = WFS1
         If WFS1.Chk_限于选定区域 Then
             Try
-                If Pw.C_选择区域.Rng_选择范围.End > WFS1.W0.Range.End Then
-                    Pw.C_选择区域.Rng_选择范围.SetRange(Pw.C_选择区域.Rng_选择范围.Start, WFS1.W0.Range.End)
+                If WFS1.C_选择区域.Rng_选择范围.End > WFS1.W0.Range.End Then
+                    WFS1.C_选择区域.Rng_选择范围.SetRange(WFS1.C_选择区域.Rng_选择范围.Start, WFS1.W0.Range.End)
                 End If
-                Pw.C_选择区域.Count_Hyperlinks_前部 = Pw.C_选择区域.Rng_前部范围.Hyperlinks.Count
-                Pw.C_选择区域.Count_Hyperlinks_范围 = WFS1.W0.Range(0, Pw.C_选择区域.Rng_选择范围.End).Hyperlinks.Count
-                Pw.C_选择区域.Obj_Hyperlinks = Pw.C_选择区域.Rng_选择范围.Hyperlinks
-                If Pw.C_选择区域.Count_Hyperlinks_范围 = 0 Then
-                    Pw.C_选择区域.Count_Hyperlinks_范围 = Pw.C_选择区域.Obj_Hyperlinks.Count
+                WFS1.C_选择区域.Count_Hyperlinks_前部 = WFS1.C_选择区域.Rng_前部范围.Hyperlinks.Count
+                WFS1.C_选择区域.Count_Hyperlinks_范围 = WFS1.W0.Range(0, WFS1.C_选择区域.Rng_选择范围.End).Hyperlinks.Count
+                WFS1.C_选择区域.Obj_Hyperlinks = WFS1.C_选择区域.Rng_选择范围.Hyperlinks
+                If WFS1.C_选择区域.Count_Hyperlinks_范围 = 0 Then
+                    WFS1.C_选择区域.Count_Hyperlinks_范围 = WFS1.C_选择区域.Obj_Hyperlinks.Count
                 End If
             Catch
                 WFS1.C_选择区域.Rng_选择范围 = WFS1.W0.Range
-                Pw.C_选择区域.Count_Hyperlinks_前部 = 0
-                Pw.C_选择区域.Count_Hyperlinks_范围 = WFS1.W0.Range.Hyperlinks.Count
-                Pw.C_选择区域.Obj_Hyperlinks = WFS1.W0.Range.Hyperlinks
+                WFS1.C_选择区域.Count_Hyperlinks_前部 = 0
+                WFS1.C_选择区域.Count_Hyperlinks_范围 = WFS1.W0.Range.Hyperlinks.Count
+                WFS1.C_选择区域.Obj_Hyperlinks = WFS1.W0.Range.Hyperlinks
             End Try
         Else
-            Pw.C_选择区域.Count_Hyperlinks_前部 = 0
-            Pw.C_选择区域.Count_Hyperlinks_范围 = WFS1.W0.Range.Hyperlinks.Count
-            Pw.C_选择区域.Obj_Hyperlinks = WFS1.W0.Range.Hyperlinks
+            WFS1.C_选择区域.Count_Hyperlinks_前部 = 0
+            WFS1.C_选择区域.Count_Hyperlinks_范围 = WFS1.W0.Range.Hyperlinks.Count
+            WFS1.C_选择区域.Obj_Hyperlinks = WFS1.W0.Range.Hyperlinks
         End If
     End Sub
 #End Region

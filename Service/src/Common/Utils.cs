@@ -14,8 +14,7 @@ namespace Service.Common
         public string GetHash(string source)
         {
             MD5CryptoServiceProvider md5 = new MD5CryptoServiceProvider();
-            string pwd = "";
-            pwd = BitConverter.ToString(md5.ComputeHash(System.Text.UTF8Encoding.UTF8.GetBytes(source))); //加密Byte[]类型数组   
+            string pwd = BitConverter.ToString(md5.ComputeHash(System.Text.UTF8Encoding.UTF8.GetBytes(source))); //加密Byte[]类型数组   
             pwd = pwd.Replace("-", "").ToUpper();
             return pwd;
         }

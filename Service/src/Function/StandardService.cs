@@ -10,9 +10,7 @@ namespace Service.Function
             Dictionary<string, string> dictionary = new Dictionary<string, string>();
             // "stds_str" is the form field name the v2/std_match endpoint reads.
             dictionary.Add("stds_str", standardStr);
-            // The cast to Dictionary<string, object> throws InvalidCastException if
-            // SendPostRequest returns another type; a null result passes through.
-            return (Dictionary<string, object>)HttpRequest.SendPostRequest("v2/std_match", dictionary);
+            return HttpRequest.SendPostRequest("v2/std_match", dictionary);
         }
     }
 }
