@@ -25,12 +25,12 @@ Partial Public Class Win32Api
         End With
         Dim ItmName As String = String.Empty
         Dim StaPosStrBuid As String = String.Empty
-        Dim StaPosString As String = String.Empty
+        Dim ParText As String = String.Empty
         Dim ParStaPosLast As Long = 0
         Dim ParStaPosLastOk As Long = -1
         With Pri_Find_RangeObj
             Do While .Find.Execute
-                StaPosString = .Paragraphs.Last.Range.Text
+                ParText = .Paragraphs.Last.Range.Text
                 '记录定位文本的开始,以用于获取停止查找的条件判断
                 ParStaPosLast = .Paragraphs.Last.Range.Start
                 '如果最后得到的段落的值小于等于上一次的值,说明找到末尾了,应该退出了
@@ -38,12 +38,12 @@ Partial Public Class Win32Api
                     Exit Do
                 End If
                 '如果是空段落的话,不记录
-                If Len(StaPosString) < 2 Then
+                If Len(ParText) < 2 Then
                     GoTo NextP
                 End If
                 '跳转表格的段落
                 If .Information(Word.WdInformation.wdWithInTable) = False Then
-                    ItmName += StaPosString
+                    ItmName += ParText
                     StaPosStrBuid &= ParStaPosLast & vbCr
                 Else
                     ' This changes the document: the whole table's outline level is reset to body
@@ -67,48 +67,48 @@ NextP:
     Public Shared Function 数字转中文(ByVal Numb As String) As String
         Dim NumbLeng As Integer
         Dim i As Integer
-        Dim utf As String
+        Dim Units As String
         Dim Rst As String
-        Dim Theolo As Boolean
+        Dim ZeroAdded As Boolean
         NumbLeng = Len(Numb)
-        utf = "万千百十"
+        Units = "万千百十"
         Rst = ""
-        Theolo = False
+        ZeroAdded = False
         For i = 1 To NumbLeng
             Select Case CInt(Mid(Numb, NumbLeng - i + 1, 1))
                 Case 1
                     ' Position 6-i picks the unit: none for i=1, then 十, 百, 千, 万.
-                    Rst = "一" + Mid(utf, 5 - i + 1, 1) + Rst
-                    Theolo = False
+                    Rst = "一" + Mid(Units, 5 - i + 1, 1) + Rst
+                    ZeroAdded = False
                 Case 2
-                    Rst = "二" + Mid(utf, 5 - i + 1, 1) + Rst
-                    Theolo = False
+                    Rst = "二" + Mid(Units, 5 - i + 1, 1) + Rst
+                    ZeroAdded = False
                 Case 3
-                    Rst = "三" + Mid(utf, 5 - i + 1, 1) + Rst
-                    Theolo = False
+                    Rst = "三" + Mid(Units, 5 - i + 1, 1) + Rst
+                    ZeroAdded = False
                 Case 4
-                    Rst = "四" + Mid(utf, 5 - i + 1, 1) + Rst
-                    Theolo = False
+                    Rst = "四" + Mid(Units, 5 - i + 1, 1) + Rst
+                    ZeroAdded = False
                 Case 5
-                    Rst = "五" + Mid(utf, 5 - i + 1, 1) + Rst
-                    Theolo = False
+                    Rst = "五" + Mid(Units, 5 - i + 1, 1) + Rst
+                    ZeroAdded = False
                 Case 6
-                    Rst = "六" + Mid(utf, 5 - i + 1, 1) + Rst
-                    Theolo = False
+                    Rst = "六" + Mid(Units, 5 - i + 1, 1) + Rst
+                    ZeroAdded = False
                 Case 7
-                    Rst = "七" + Mid(utf, 5 - i + 1, 1) + Rst
-                    Theolo = False
+                    Rst = "七" + Mid(Units, 5 - i + 1, 1) + Rst
+                    ZeroAdded = False
                 Case 8
-                    Rst = "八" + Mid(utf, 5 - i + 1, 1) + Rst
-                    Theolo = False
+                    Rst = "八" + Mid(Units, 5 - i + 1, 1) + Rst
+                    ZeroAdded = False
                 Case 9
-                    Rst = "九" + Mid(utf, 5 - i + 1, 1) + Rst
-                    Theolo = False
+                    Rst = "九" + Mid(Units, 5 - i + 1, 1) + Rst
+                    ZeroAdded = False
                 Case 0
                     ' Only the first of a run of zeros adds 零, e.g. "1001" gives 一千零一.
-                    If Theolo = False Then
+                    If ZeroAdded = False Then
                         Rst = "零" + Rst
-                        Theolo = True
+                        ZeroAdded = True
                     End If
             End Select
         Next
@@ -129,7 +129,7 @@ NextP:
     Public Shared Function 数字转罗马(ByVal Numb As Integer) As String
         Dim MyNumb() As Integer = New Integer(12) {}
         Dim myroma() As String = New String(12) {}
-        Dim S1 As Integer
+        Dim i As Integer
         Dim s As String
         s = ""
         MyNumb(0) = 1000
@@ -158,13 +158,13 @@ NextP:
         myroma(10) = "V"
         myroma(11) = "IV"
         myroma(12) = "I"
-        S1 = 0
+        i = 0
         While Numb <> 0
-            While Numb >= MyNumb(S1)
-                Numb -= MyNumb(S1)
-                s += myroma(S1)
+            While Numb >= MyNumb(i)
+                Numb -= MyNumb(i)
+                s += myroma(i)
             End While
-            S1 += 1
+            i += 1
         End While
         Return s
     End Function

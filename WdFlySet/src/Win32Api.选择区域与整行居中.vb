@@ -187,10 +187,10 @@ Partial Public Class Win32Api
     Public Shared Sub 段落中间插入空格整行居中(ByVal WFS1 As ClsSet, ByVal 待处理段落 As Word.Range)
         Dim i As Integer, 第一个有效空格 As Integer, n As Integer
         Dim j As Integer
-        Dim blFalg As Boolean
-        Dim str1 As Word.Range
-        Dim 原段落字符数 As Integer
-        Dim 现段落字符数 As Integer
+        Dim bol空格插入成功 As Boolean
+        Dim 临时范围 As Word.Range
+        Dim 首字符行号 As Integer
+        Dim 段末行号 As Integer
         Dim 循环标识 As Integer
 
         With 待处理段落
@@ -226,52 +226,52 @@ Partial Public Class Win32Api
                 .ParagraphFormat.Alignment = Word.WdParagraphAlignment.wdAlignParagraphRight
                 '设置段落不是基于单词分布
                 .ParagraphFormat.WordWrap = False
-                str1 = WFS1.W0.Range(.Start + 第一个有效空格 - 1, .End - 1)
+                临时范围 = WFS1.W0.Range(.Start + 第一个有效空格 - 1, .End - 1)
                 ' The first and last characters' line numbers are compared. A difference means the
                 ' paragraph already spans more than one line.
                 .Characters.First.Select()
-                原段落字符数 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdFirstCharacterLineNumber)
+                首字符行号 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdFirstCharacterLineNumber)
                 .Characters.Last.Select()
-                现段落字符数 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdFirstCharacterLineNumber)
+                段末行号 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdFirstCharacterLineNumber)
                 j = 0
-                blFalg = False
+                bol空格插入成功 = False
                 ' Pads the gap one space at a time until the paragraph end drops to a new line or
                 ' the range counts more than one line. The cap of 100 keeps the loop from running
                 ' forever when the line number never changes.
-                Do While 现段落字符数 = 原段落字符数 And .ComputeStatistics(Word.WdStatistic.wdStatisticLines) = 1 And j < 100
+                Do While 段末行号 = 首字符行号 And .ComputeStatistics(Word.WdStatistic.wdStatisticLines) = 1 And j < 100
                     ' New spaces go right after the first space of the run. In the example that is
                     ' after position 3, so the text after the gap moves right.
                     .Characters.Item(第一个有效空格 - n + 1).InsertAfter(Space(1))
-                    现段落字符数 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdFirstCharacterLineNumber)
-                    blFalg = True
+                    段末行号 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdFirstCharacterLineNumber)
+                    bol空格插入成功 = True
                     j += 1
                 Loop
                 ' The last space added is the one that pushed the text onto a second line, so one
                 ' space is removed again.
-                If blFalg Then
+                If bol空格插入成功 Then
                     .Characters.Item(第一个有效空格 - n + 2).Text = String.Empty
                 Else
                     ' This branch runs when the paragraph already wraps and the gap holds at least
                     ' two spaces. Spaces are removed until it fits on one line.
-                    If 现段落字符数 <> 原段落字符数 And InStr(WFS1.KeyWords.Str_空格和制表符, .Characters.Item(第一个有效空格 - 1).Text) > 0 Then
-                        Do While 现段落字符数 <> 原段落字符数 And .ComputeStatistics(Word.WdStatistic.wdStatisticLines) > 1
+                    If 段末行号 <> 首字符行号 And InStr(WFS1.KeyWords.Str_空格和制表符, .Characters.Item(第一个有效空格 - 1).Text) > 0 Then
+                        Do While 段末行号 <> 首字符行号 And .ComputeStatistics(Word.WdStatistic.wdStatisticLines) > 1
                             If InStr(WFS1.KeyWords.Str_空格和制表符, .Characters.Item(第一个有效空格 - 2).Text) > 0 Then
                                 ' The selection stays on the paragraph mark, so the line-number
                                 ' read below still checks the paragraph end.
                                 .Characters.Item(第一个有效空格 - 1).Text = String.Empty
                                 第一个有效空格 -= 1
                             Else
-                                If 现段落字符数 <> 原段落字符数 Then
+                                If 段末行号 <> 首字符行号 Then
                                     ' When the gap is down to one space, doubled spaces earlier in
                                     ' the paragraph are thinned instead, working backwards. The
                                     ' loop stops once the paragraph fits on one line.
-                                    str1.SetRange(.Start, .Start + 第一个有效空格 - 2)
-                                    For 循环标识 = str1.Characters.Count To 2 Step -1
+                                    临时范围.SetRange(.Start, .Start + 第一个有效空格 - 2)
+                                    For 循环标识 = 临时范围.Characters.Count To 2 Step -1
                                         If InStr(WFS1.KeyWords.Str_空格和制表符, .Characters.Item(循环标识).Text) > 0 And
                                             InStr(WFS1.KeyWords.Str_空格和制表符, .Characters.Item(循环标识 - 1).Text) > 0 Then
                                             .Characters.Item(循环标识).Text = String.Empty
-                                            现段落字符数 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdFirstCharacterLineNumber)
-                                            If 现段落字符数 = 原段落字符数 Or .ComputeStatistics(Word.WdStatistic.wdStatisticLines) = 1 Then
+                                            段末行号 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdFirstCharacterLineNumber)
+                                            If 段末行号 = 首字符行号 Or .ComputeStatistics(Word.WdStatistic.wdStatisticLines) = 1 Then
                                                 Exit For
                                             End If
                                         End If
@@ -281,11 +281,11 @@ Partial Public Class Win32Api
                                     Exit Do
                                 End If
                             End If
-                            现段落字符数 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdFirstCharacterLineNumber)
+                            段末行号 = WFS1.oWORD.Selection.Information(Word.WdInformation.wdFirstCharacterLineNumber)
                         Loop
                     End If
                 End If
-                str1 = Nothing
+                临时范围 = Nothing
             End If
         End With
         待处理段落 = Nothing

@@ -43,9 +43,9 @@ namespace Service.Common
             createKeyPair();
 
             Dictionary<string, string> kvPair = new Dictionary<string, string>();
-            string kkk = "这是一行没有任何意义的文字，你看完了等于没看";
+            string plainText = "这是一行没有任何意义的文字，你看完了等于没看";
 
-            kvPair.Add("data", RSAEncrypt(kkk));
+            kvPair.Add("data", RSAEncrypt(plainText));
             // Sends the Base64 ciphertext under the "data" key.
             DAO.HttpRequest.SendPostRequest("test", kvPair);
         }
