@@ -532,8 +532,8 @@ Partial Public Class Win32Api
                 iLenth = 格式字符串.Length + 1
             End If
             If IsNumeric(Mid(格式字符串, iStart, iLenth - iStart).Trim) Then
-                Dim 颜色字符串 As Integer = CInt(Mid(格式字符串, iStart, iLenth - iStart).Trim)
-                Col_参数 = Color.FromArgb(颜色字符串)
+                Dim 颜色值 As Integer = CInt(Mid(格式字符串, iStart, iLenth - iStart).Trim)
+                Col_参数 = Color.FromArgb(颜色值)
             End If
         End If
         Return Col_参数

@@ -191,7 +191,7 @@ Public Class 格式_歧义编号
         Dim CLS_格式设置 As New ClsStyle
         Call CLS_格式设置.字体和段落格式(WFS, Pub_Path_ConfigDB3)
         ' Font and colour are refreshed only when Chk_大纲修复 is False.
-        If WFS.Chk_大纲修复 = False AndAlso WFS.Chk_大纲修复 = False Then
+        If WFS.Chk_大纲修复 = False Then
             With 歧义编号中文_一二三低级别CheckBox
                 .Font = WFS.Public_当前使用的格式.Font_中文字体
                 .ForeColor = WFS.Public_当前使用的格式.Color_颜色
@@ -204,7 +204,7 @@ Public Class 格式_歧义编号
         WFS.Public_当前使用的格式 = WFS.歧义编号中文_双圆括号一二三低级别
         Dim CLS_格式设置 As New ClsStyle
         Call CLS_格式设置.字体和段落格式(WFS, Pub_Path_ConfigDB3)
-        If WFS.Chk_大纲修复 = False AndAlso WFS.Chk_大纲修复 = False Then
+        If WFS.Chk_大纲修复 = False Then
             With 歧义编号中文_双圆括号一二三低级别CheckBox
                 .Font = WFS.Public_当前使用的格式.Font_中文字体
                 .ForeColor = WFS.Public_当前使用的格式.Color_颜色

@@ -6,14 +6,14 @@ namespace Service.Function
 {
     public class RecordService
     {
-        public static bool uploadRecord(string name,int type,int charCount,int chineseCount,int  pageCOunt,int floatImgCount,int insertImgCount,
+        public static bool uploadRecord(string name,int type,int charCount,int chineseCount,int  pageCount,int floatImgCount,int insertImgCount,
                                         float fontSize,string firstParagraph,int tableCount) {
             Dictionary<string, string> param = new Dictionary<string, string>();
             param.Add("name", name);
             param.Add("type",type+"");
             param.Add("charCount", charCount + "");
             param.Add("wordCount", chineseCount + "");
-            param.Add("pageCount", pageCOunt + "");
+            param.Add("pageCount", pageCount + "");
             param.Add("floatImgCount", floatImgCount + "");
             param.Add("insertImgCount", insertImgCount + "");
             param.Add("fontSize", fontSize + "");
